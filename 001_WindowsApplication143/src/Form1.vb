@@ -22,6 +22,12 @@ Public Class Form1
         Text = "061---  苯環 角點上的圓  "
     End Sub
 
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Invalidate()
+    End Sub
+
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Timer1 keeps the default 100 ms interval, so the 153rd tick comes after about 15
         ' seconds. If Process.Start throws, End is not reached.

@@ -30,6 +30,12 @@ Public Class Form1
         Me.Text = "060---  苯環上的圓  彩色背景 "
     End Sub
 
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Invalidate()
+    End Sub
+
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         exitN += 1
         ' After 153 ticks the next demo starts and this one ends.

@@ -50,6 +50,12 @@ Public Class Form1
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "065---  苯環上的旋轉方塊  "
     End Sub
+
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Invalidate()
+    End Sub
     Private Sub timer1_tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         exitN = exitN + 1
         ' After 925 ticks (about 18.5 s at the 20 ms interval) the next program in the series is

@@ -19,6 +19,12 @@ Public Class Form1
         Me.Text = "043---   圓形 堆成的橢圓"
     End Sub
 
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+        Invalidate()
+    End Sub
+
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         exitN += 1
         If exitN > 420 Then

@@ -44,6 +44,12 @@ Public Class Form1
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "067---  彈簧  "
     End Sub
+
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        Invalidate()
+    End Sub
     Private Sub timer1_tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim p1, p2, p3, p4 As Pen
 

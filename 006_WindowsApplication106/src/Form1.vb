@@ -42,6 +42,12 @@ Public Class Form1
         Me.Text = "039--- 幾何形的重疊"
     End Sub
 
+    ' Mono paints only the part of the form that no child covers, and PictureBox1 covers it all:
+    ' invalidating the form once it is shown brings the first Form1_Paint, as Windows does.
+    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        Invalidate()
+    End Sub
+
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         exitN += 1
         ' After 850 ticks the next demo is started and this one ends.

@@ -30,4 +30,13 @@ Namespace My
             End Get
         End Property
     End Class
+
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.WindowsApplication149.My.MySettings
+            Get
+                Return Global.WindowsApplication149.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
