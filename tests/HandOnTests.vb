@@ -8,6 +8,9 @@ Public Class HandOnTests
             .WorkingDirectory = IO.Path.GetDirectoryName(GetType(HandOnTests).Assembly.Location),
             .UseShellExecute = False,
             .RedirectStandardOutput = True}
+        ' With this, a break with no debugger attached stops the program with a trap, as on Windows,
+        ' where Mono would otherwise go on past it.
+        start.EnvironmentVariables("MONO_DEBUG") = "native-debugger-break"
         Using program = Process.Start(start)
             ' The programs it starts write to the same pipe, so its end is read only when they end too.
             Dim output = program.StandardOutput.ReadToEndAsync()

@@ -35,7 +35,7 @@ Public Class Form1
         If (exitN > 152) Then
             exitN = 0
             Process.Start("062144.exe")
-            Stop
+            If Debugger.IsAttached Then Stop
             End
         End If
         ' Transparent pixels let the black background of PictureBox1 show through.

@@ -42,7 +42,7 @@ Public Class Form1
         If exitN > 152 Then
             exitN = 0
             Process.Start("061143.exe")
-            Stop
+            If Debugger.IsAttached Then Stop
             End
         End If
         g1.Clear(Color.Transparent)
@@ -146,6 +146,7 @@ Public Class Form1
                         g1.DrawLine(pen, x(i), y(i), xx(j), yy(j))
                     Next
                 Next
+                pen.Dispose()
             Next
         Next
         PictureBox1.Image = bmp1

@@ -63,7 +63,7 @@ Public Class Form1
         If exitN > 925 Then
             exitN = 0
             System.Diagnostics.Process.Start("066148.exe")
-            Stop
+            If Debugger.IsAttached Then Stop
             End
         End If
         ' Clearing to transparent lets the PictureBox BackColor show between shapes.
@@ -131,6 +131,7 @@ Public Class Form1
                 ' The hexagon is filled after its squares, so it covers their inner parts.
                 g1.FillPolygon(sbrush, hexagon)
             Next
+            sbrush.Dispose() : sbrush3.Dispose()
         Next
 
 
@@ -170,6 +171,7 @@ Public Class Form1
                 Next
                 g1.FillPolygon(sbrush1, hexagon)
             Next
+            sbrush1.Dispose() : sbrush3.Dispose()
         Next
         PictureBox1.Image = bmp1
     End Sub

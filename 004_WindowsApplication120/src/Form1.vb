@@ -30,7 +30,7 @@ Public Class Form1
         If exitN > 420 Then
             exitN = 0
             Process.Start("044123.exe")
-            Stop
+            If Debugger.IsAttached Then Stop
             End
         End If
         b -= db
@@ -64,6 +64,7 @@ Public Class Form1
 
                 PictureBox1.Image = bmp1
         End Select
+        p1.Dispose()
 
     End Sub
 End Class

@@ -58,7 +58,7 @@ Public Class Form1
         If exitN > 925 Then
             exitN = 0
             Process.Start("068150.exe")
-            Stop
+            If Debugger.IsAttached Then Stop
             End
         End If
 
@@ -164,6 +164,7 @@ Public Class Form1
             cy = 325 + dia2 * Math.Sin(thi * m) - rad
             g1.DrawEllipse(p4, cx, cy, 2 * rad, 2 * rad)
         Next
+        p1.Dispose() : p2.Dispose() : p3.Dispose() : p4.Dispose()
 
 
         PictureBox1.Image = bmp1

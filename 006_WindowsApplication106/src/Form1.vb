@@ -54,7 +54,8 @@ Public Class Form1
         If exitN > 50 * 17 Then
             exitN = 0
             Process.Start("040107.exe")
-            Stop : End
+            If Debugger.IsAttached Then Stop
+            End
         End If
         countN += 1
         If countN > 199 Then countN = 0
@@ -135,6 +136,7 @@ Public Class Form1
                     g1.DrawLine(pns, x5, y5, x1, y1)
                 Next
         End Select
+        pns.Dispose() : ranBrush.Dispose()
         PictureBox1.Image = bmp1
     End Sub
 End Class
