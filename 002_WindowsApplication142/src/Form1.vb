@@ -77,30 +77,30 @@ Public Class Form1
                 For i = 4 To 0 Step -1
                     Select Case dirN
                         Case 2
-                            Dim tri1 = New SolidBrush(Color.FromArgb(255 - 50 * i, 242 - 48 * i, 0))
-                            g1.FillEllipse(tri1, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(255 - 50 * i, 242 - 48 * i, 0))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 4
-                            Dim tri3 = New SolidBrush(Color.FromArgb(0, 162 - 32 * i, 232 - 46 * i))
-                            g1.FillEllipse(tri3, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(0, 162 - 32 * i, 232 - 46 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 3
-                            Dim tri2 = New SolidBrush(Color.FromArgb(34 - 6 * i, 177 - 35 * i, 76 - 15 * i))
-                            g1.FillEllipse(tri2, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(34 - 6 * i, 177 - 35 * i, 76 - 15 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 0
-                            Dim tri4 = New SolidBrush(Color.FromArgb(237 - 47 * i, 28 - 5 * i, 36 - 7 * i))
-                            g1.FillEllipse(tri4, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(237 - 47 * i, 28 - 5 * i, 36 - 7 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
 
                         Case 6
-                            Dim tri5 = New SolidBrush(Color.FromArgb(163 - 32 * i, 73 - 14 * i, 164 - 32 * i))
-                            g1.FillEllipse(tri5, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(163 - 32 * i, 73 - 14 * i, 164 - 32 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 7
-                            Dim tri6 = New SolidBrush(Color.FromArgb(255 - 51 * i, 174 - 34 * i, 201 - 40 * i))
-                            g1.FillEllipse(tri6, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(255 - 51 * i, 174 - 34 * i, 201 - 40 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 1
-                            Dim tri7 = New SolidBrush(Color.FromArgb(255 - 50 * i, 127 - 25 * i, 39 - 7 * i))
-                            g1.FillEllipse(tri7, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(255 - 50 * i, 127 - 25 * i, 39 - 7 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                         Case 5
-                            Dim tri8 = New SolidBrush(Color.FromArgb(63 - 12 * i, 72 - 14 * i, 204 - 40 * i))
-                            g1.FillEllipse(tri8, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
+                            Dim brush = New SolidBrush(Color.FromArgb(63 - 12 * i, 72 - 14 * i, 204 - 40 * i))
+                            g1.FillEllipse(brush, cx - i * rad - rad, cy - i * rad - rad, (i + 1) * rad * 2, (i + 1) * rad * 2)
                     End Select
                 Next
                 Dim pen As New Pen(Color.FromArgb(200, 255, 255))
