@@ -51,7 +51,7 @@ Public Class Form1
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         exitN += 1
         ' After 850 ticks the next demo is started and this one ends.
-        If exitN > 50 * 17 Then
+        If exitN > 850 Then
             exitN = 0
             Process.Start("040107.exe")
             If Debugger.IsAttached Then Stop
