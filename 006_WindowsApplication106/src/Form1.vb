@@ -70,7 +70,7 @@ Public Class Form1
         clr3 = clr3 + d3 : If clr3 > 254 Then clr3 = 115
         ' drad only flips sign here, so rad can overshoot 50 or 600 by one step.
         rad += drad : If rad > 600 Or rad < 50 Then drad = -drad
-        thi2 += 0.02 : If thi2 > 6.2832 Then thi2 = 0
+        thi2 += dthi : If thi2 > 6.2832 Then thi2 = 0
         rayx = rad * Math.Cos(thi2) + 650
         rayy = rad * Math.Sin(thi2) + 350
 
